@@ -314,7 +314,7 @@ Public Class frm_Principal
             cmdColor.BackColor = Color.Transparent
             If IsDBNull(dr(varInicio.Nombre_Campo_Config_colorfondo)) = False Then
                 If dr(varInicio.Nombre_Campo_Config_colorfondo).ToString.Length > 5 Then
-                    If dr(varInicio.Nombre_Campo_Config_colorfondo).ToString.Substring(0, 1) = "." Then
+                    If dr(varInicio.Nombre_Campo_Config_colorfondo).ToString.Substring(0, 1) = "-" Then
                         cmdColor.BackColor = Color.FromArgb(dr(varInicio.Nombre_Campo_Config_colorfondo).ToString)
                     Else
                         cmdColor.BackColor = ColorTranslator.FromOle(dr(varInicio.Nombre_Campo_Config_colorfondo).ToString)
@@ -955,7 +955,7 @@ Public Class frm_Principal
         'Conexión con Informes
         Dim StrCnInfomes As String = FormIni.ProviderSQL & Application.StartupPath + FormIni.cn.BDCn
 
-        ' Uses the provider, the startup path and BDCn, whereas AbrirBD omits the startup path.
+        ' Uses the provider, the startup path and BDCn, the same file as AbrirBD.
         pConnectionInformes = New OleDbConnection(StrCnInfomes)
 
     End Sub
@@ -964,7 +964,7 @@ Public Class frm_Principal
 
     Private Sub AbrirBD()
 
-        Dim VarConnect As String = FormIni.ProviderSQL & FormIni.cn.BDCn
+        Dim VarConnect As String = FormIni.ProviderSQL & Application.StartupPath + FormIni.cn.BDCn
 
         cn_oleDb = New OleDbConnection(VarConnect)
 
