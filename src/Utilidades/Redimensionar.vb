@@ -55,7 +55,12 @@ Namespace Global.Utilidades
         Public Sub AbrirAyuda(ByVal webText As String, ByVal pagina As String)
             Dim direccion As String = New Uri(Path.GetFullPath(pagina.Replace("\", Path.DirectorySeparatorChar))).AbsoluteUri
             If webText <> "" Then direccion &= "#" & webText
-            Process.Start(direccion)
+            'En Linux el sistema abre los documentos con xdg-open
+            If Environment.OSVersion.Platform = PlatformID.Unix Then
+                Process.Start("xdg-open", """" & direccion & """")
+            Else
+                Process.Start(direccion)
+            End If
         End Sub
     End Class
 
