@@ -19,9 +19,9 @@ INSERT INTO Migracion VALUES ('', 'SeccionesMigracion');
 -- Licencia del centro: no se incluye ninguna
 CREATE TABLE Licencias (Arbol TEXT, TipoLic TEXT, FechaInicio DATETIME, FechaFin DATETIME);
 CREATE TABLE Colores (Indice INTEGER, ColorFondo INTEGER, ColorMarcoBoton INTEGER, ColorFoco INTEGER, ColorTextBox INTEGER);
-INSERT INTO Colores VALUES (0, -460552, -16777216, -256, -1);
-INSERT INTO Colores VALUES (1, -2894893, -16776961, -32, -657931);
-INSERT INTO Colores VALUES (2, -12566464, -1, -16711681, -2302756);
+INSERT INTO Colores VALUES (0, -13619152, -16777216, -256, -1);
+INSERT INTO Colores VALUES (1, -14730657, -16776961, -32, -657931);
+INSERT INTO Colores VALUES (2, -14791381, -1, -16711681, -2302756);
 CREATE TABLE ColoresFormulario (Arbol TEXT, Formulario TEXT, Indice INTEGER);
 CREATE TABLE Restricciones (Formulario TEXT, Modificar INTEGER);
 CREATE TABLE Traducciones (Idioma TEXT, Texto TEXT, Traduccion TEXT);

@@ -9,9 +9,12 @@ Namespace Global.System.Data.OleDb
         Friend ReadOnly Sqlite As SqliteConnection
         Public ReadOnly Property ConnectionString As String
 
+        Shared Sub New()
+            SqliteFunction.RegisterFunction(GetType(FuncionVal))
+        End Sub
+
         Public Sub New(ByVal cadena As String)
             ConnectionString = cadena
-            SqliteFunction.RegisterFunction(GetType(FuncionVal))
             Sqlite = New SqliteConnection("Data Source=" & DataSource)
         End Sub
 

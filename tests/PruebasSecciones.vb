@@ -238,11 +238,11 @@ Public Class PruebasSecciones
         f.fr_Zoom1.PerformClick()
         Assert.That(f.Width, [Is].EqualTo(CInt(ancho * 0.8)).Within(1))
         f.fr_Zoom2.PerformClick()
-        Assert.That(f.fr_cabecera.BackColor.ToArgb, [Is].EqualTo(-2894893))
+        Assert.That(f.fr_cabecera.BackColor.ToArgb, [Is].EqualTo(-14730657))
         Assert.That(Leer("select Indice from ColoresFormulario"), [Is].EqualTo(1))
         f.fr_Zoom2.PerformClick()
         f.fr_Zoom2.PerformClick()
-        Assert.That(f.fr_cabecera.BackColor.ToArgb, [Is].EqualTo(-460552))
+        Assert.That(f.fr_cabecera.BackColor.ToArgb, [Is].EqualTo(-13619152))
     End Sub
 
     <Test> Public Sub J12_RedimensionarEscalaCadaControl()
