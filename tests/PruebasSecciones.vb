@@ -239,6 +239,7 @@ Public Class PruebasSecciones
         Assert.That(f.Width, [Is].EqualTo(CInt(ancho * 0.8)).Within(1))
         f.fr_Zoom2.PerformClick()
         Assert.That(f.fr_cabecera.BackColor.ToArgb, [Is].EqualTo(-14730657))
+        Assert.That(f.Panel4.BackColor, [Is].EqualTo(Color.Silver))
         Assert.That(Leer("select Indice from ColoresFormulario"), [Is].EqualTo(1))
         f.fr_Zoom2.PerformClick()
         f.fr_Zoom2.PerformClick()

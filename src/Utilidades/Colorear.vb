@@ -28,9 +28,11 @@ Namespace Global.Utilidades
             esquema = tabla.Rows(0)
         End Sub
 
-        'Pinta los paneles con el fondo y las cajas de texto con su color
+        'Pinta los paneles con el fondo y las cajas de texto con su color; un panel con letras
+        'oscuras se queda con su fondo claro para que se lean
         Public Sub ColorearFormulario(ByVal c As Control)
-            If TypeOf c Is Form OrElse TypeOf c Is Panel Then c.BackColor = Color.FromArgb(esquema("ColorFondo"))
+            Dim letrasOscuras As Boolean = c.Controls.OfType(Of Label).Any(Function(l) l.ForeColor.GetBrightness < 0.5)
+            If TypeOf c Is Form OrElse (TypeOf c Is Panel AndAlso Not letrasOscuras) Then c.BackColor = Color.FromArgb(esquema("ColorFondo"))
             If TypeOf c Is TextBox Then c.BackColor = ObtenercolorTextBox()
             For Each hijo As Control In c.Controls
                 ColorearFormulario(hijo)
