@@ -651,7 +651,7 @@ Public Class frm_Principal
             ElseIf desdonde = "Modificar" Then
                 ' The row is located by internal key, plus the name as it was loaded when
                 ' consultar_secciones is set, so a renamed section still matches its old name.
-                conBa.Update_BD_Local(varInicio.TablaSeccionesObjetos, strSQL, tabla_secciones, consultar_secciones, varInicio.Nombre_Campo_Config_codigoseccion & "=" & CStr(codigo_id_secciones) & IIf(consultar_secciones, " and Nombre='" & campoNombreSeccion & "'", ""), True, CStr(2), "codigo", "", ddcc)
+                conBa.Update_BD_Local(varInicio.TablaSeccionesObjetos, strSQL, tabla_secciones, consultar_secciones, varInicio.Nombre_Campo_Config_codigoseccion & "=" & CStr(codigo_id_secciones) & IIf(consultar_secciones, " and Nombre=?", ""), True, CStr(2), "codigo", "", ddcc, If(consultar_secciones, {campoNombreSeccion}, New Object() {}))
             End If
 
             ' Reloads the buttons, points Pos_seccion_actual at the saved key and shows it; this

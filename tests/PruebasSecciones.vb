@@ -300,6 +300,8 @@ Public Class PruebasSecciones
         f.txtnombre.Text = "Vinos"
         f.cmdAceptar.PerformClick()
         Assert.That(Leer("select Nombre from SeccionesMigracion where codigo=4"), [Is].EqualTo("Vinos"))
+        f.txtnombre.Text = "L'Avi"
+        f.cmdAceptar.PerformClick()
         f.txtnombre.Text = "Cavas"
         f.cmdAceptar.PerformClick()
         Assert.That(Leer("select Nombre from SeccionesMigracion where codigo=4"), [Is].EqualTo("Cavas"))

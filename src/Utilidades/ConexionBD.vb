@@ -36,15 +36,15 @@ Namespace Global.Utilidades
 
         ''' <summary>
         ''' Actualiza con la lista "campo=valor$" las filas que cumplen where y, si consultar, las
-        ''' mismas en la tabla de la migración.
+        ''' mismas en la tabla de la migración; cada "?" del where toma, en orden, uno de valoresWhere.
         ''' </summary>
-        Public Sub Update_BD_Local(ByVal tabla As String, ByVal lista As String, ByVal tablaMigracion As String, ByVal consultar As Boolean, ByVal where As String, ByVal registrar As Boolean, ByVal accion As String, ByVal campoClave As String, ByVal campoIdioma As String, ByVal decimales As Long)
-            Escribir(tabla, lista, where)
-            If consultar Then Escribir(tablaMigracion, lista, where)
+        Public Sub Update_BD_Local(ByVal tabla As String, ByVal lista As String, ByVal tablaMigracion As String, ByVal consultar As Boolean, ByVal where As String, ByVal registrar As Boolean, ByVal accion As String, ByVal campoClave As String, ByVal campoIdioma As String, ByVal decimales As Long, ByVal ParamArray valoresWhere() As Object)
+            Escribir(tabla, lista, where, valoresWhere)
+            If consultar Then Escribir(tablaMigracion, lista, where, valoresWhere)
         End Sub
 
         'Sin where inserta; un valor vacío se guarda como NULL
-        Private Sub Escribir(ByVal tabla As String, ByVal lista As String, ByVal where As String)
+        Private Sub Escribir(ByVal tabla As String, ByVal lista As String, ByVal where As String, ByVal ParamArray valoresWhere() As Object)
             Dim campos As New List(Of String)
             Dim valores As New List(Of Object)
             For Each par In lista.Split("$"c).Where(Function(p) p <> "")
@@ -56,6 +56,7 @@ Namespace Global.Utilidades
             If where Is Nothing Then
                 sql = "insert into " & tabla & " (" & String.Join(",", campos) & ") values (" & String.Join(",", campos.Select(Function(c) "?")) & ")"
             End If
+            valores.AddRange(valoresWhere)
             Dim comando As New OleDbCommand(sql, conexion)
             valores.ForEach(Sub(v) comando.Parameters.AddWithValue("?", v))
             comando.ExecuteNonQuery()
