@@ -370,7 +370,7 @@ Public Class frm_Principal
         redimensionar.AbrirAyuda(webText, Application.StartupPath & "\" & LCase(Replace(lblTitulo.Text, "Frm_", "")) & ".asp")
     End Sub
 
-    Private Sub cmddLocalizacionRegional_Click(sender As Object, e As EventArgs) Handles Bandera.Click
+    Private Sub cmdLocalizacionRegional_Click(sender As Object, e As EventArgs) Handles Bandera.Click
         Dim frm As ConfRegional.frm_Principal
         frm = New ConfRegional.frm_Principal(cn_oleDb, disco, procesador, Me.redimensionar, Cadena2)
         frm.Show()
@@ -494,16 +494,16 @@ Public Class frm_Principal
     ''' quotes are doubled before the text goes into the SQL.
     ''' </summary>
     Private Function obtener_Codigo_por_Nombre(Codigo As String) As Long
-        Dim PosicionRR As Long
+        Dim codigoEncontrado As Long
         Dim cadenaSQL As String = "select " + varInicio.Nombre_Campo_Config_codigoseccion + " from " & varInicio.TablaSeccionesObjetos & " where " & varInicio.Nombre_Campo_Config_codigo_o_descripcion & "='" & Replace(Codigo, "'", "''") & "' and " & varInicio.Nombre_Campo_Config_codigoseccion & "<>" & CStr(codigo_id_secciones) & " "
-        Dim dtrALMACEN As DataTableReader = conBa.ConsultaBD_DataTableReader(cadenaSQL)
-        PosicionRR = 0
-        If dtrALMACEN.Read Then
-            PosicionRR = dtrALMACEN.Item(varInicio.Nombre_Campo_Config_codigoseccion)
+        Dim dtrSeccion As DataTableReader = conBa.ConsultaBD_DataTableReader(cadenaSQL)
+        codigoEncontrado = 0
+        If dtrSeccion.Read Then
+            codigoEncontrado = dtrSeccion.Item(varInicio.Nombre_Campo_Config_codigoseccion)
         End If
-        dtrALMACEN.Close()
+        dtrSeccion.Close()
 
-        Return PosicionRR
+        Return codigoEncontrado
     End Function
 
     ''' <summary>
@@ -953,10 +953,10 @@ Public Class frm_Principal
     ''' <remarks></remarks>
     Public Sub AbroConexionInformes()
         'Conexión con Informes
-        Dim StrCnInfomes As String = FormIni.ProviderSQL & Application.StartupPath + FormIni.cn.BDCn
+        Dim StrCnInformes As String = FormIni.ProviderSQL & Application.StartupPath + FormIni.cn.BDCn
 
         ' Uses the provider, the startup path and BDCn, the same file as AbrirBD.
-        pConnectionInformes = New OleDbConnection(StrCnInfomes)
+        pConnectionInformes = New OleDbConnection(StrCnInformes)
 
     End Sub
 
@@ -1117,7 +1117,7 @@ Public Class frm_Principal
         lblInfo_bandera.Visible = False
     End Sub
 
-    Private Sub btnNormal_Click(sender As Object, e As EventArgs) Handles fr_Zoom2.Click
+    Private Sub btnColores_Click(sender As Object, e As EventArgs) Handles fr_Zoom2.Click
         ' Moves to the next colour index and repaints the whole form with it.
         estilo_formulario.AumentarIndicecol()
         estilo_formulario.ColorearFormulario(Me)
@@ -1160,12 +1160,12 @@ Public Class frm_Principal
 
         Dim conGeneral As ConexionBD = New ConexionBD(conexion)
 
-        Dim RSAux2 As DataTableReader = conGeneral.ConsultaBD_DataTableReader("select General.Arbol from General")
+        Dim rsAux As DataTableReader = conGeneral.ConsultaBD_DataTableReader("select General.Arbol from General")
 
-        If RSAux2.Read Then
-            disco = RSAux2.Item("Arbol")
+        If rsAux.Read Then
+            disco = rsAux.Item("Arbol")
 
-            procesador = RSAux2.Item("Arbol")
+            procesador = rsAux.Item("Arbol")
         End If
         conexion.Close()
     End Sub
