@@ -86,7 +86,7 @@ Public Class frm_Principal
     ''' consultar_secciones is True.
     ''' </summary>
     Dim campoNombreSeccion As String = ""
-    Dim accion_sql_secciones As String = CStr(0) '0-No modificado 1-Insert 2-Update
+    Dim accion_sql_secciones As String = "0" '0-No modificado 1-Insert 2-Update
     ''' <summary>
     ''' Zero-based row index into dsObjetos; callers clamp it before MostrarSeccion reads the row.
     ''' </summary>
@@ -651,7 +651,7 @@ Public Class frm_Principal
             ElseIf desdonde = "Modificar" Then
                 ' The row is located by internal key, plus the name as it was loaded when
                 ' consultar_secciones is set, so a renamed section still matches its old name.
-                conBa.Update_BD_Local(varInicio.TablaSeccionesObjetos, strSQL, tabla_secciones, consultar_secciones, varInicio.Nombre_Campo_Config_codigoseccion & "=" & CStr(codigo_id_secciones) & IIf(consultar_secciones, " and Nombre=?", ""), True, CStr(2), "codigo", "", ddcc, If(consultar_secciones, {campoNombreSeccion}, New Object() {}))
+                conBa.Update_BD_Local(varInicio.TablaSeccionesObjetos, strSQL, tabla_secciones, consultar_secciones, varInicio.Nombre_Campo_Config_codigoseccion & "=" & CStr(codigo_id_secciones) & IIf(consultar_secciones, " and Nombre=?", ""), True, "2", "codigo", "", ddcc, If(consultar_secciones, {campoNombreSeccion}, New Object() {}))
             End If
 
             ' Reloads the buttons, points Pos_seccion_actual at the saved key and shows it; this
@@ -692,8 +692,8 @@ Public Class frm_Principal
 
         ' Flags the row with SIGUE=0 instead of removing it; Update_BD_Local receives "3" as its
         ' action, where guardar_datos passes "2".
-        Dim strsql As String = "SIGUE=" & CStr(0) & "$"
-        conBa.Update_BD_Local(varInicio.TablaSeccionesObjetos, strsql, tabla_secciones, consultar_secciones, varInicio.Nombre_Campo_Config_codigoseccion & "=" & CStr(codigo_id_secciones), True, CStr(3), "", "", ddcc)
+        Dim strsql As String = "SIGUE=0$"
+        conBa.Update_BD_Local(varInicio.TablaSeccionesObjetos, strsql, tabla_secciones, consultar_secciones, varInicio.Nombre_Campo_Config_codigoseccion & "=" & CStr(codigo_id_secciones), True, "3", "", "", ddcc)
 
         'Recarga la lista para quitar el seleccionado
         CargarDatosAdaptador()
@@ -711,7 +711,6 @@ Public Class frm_Principal
         ' choice.
         If NombreSeccion <> FormIni.Salir Then
             Dim IdSeccion As String = Split(NombreSeccion, "$")(0)
-            Dim Nombre As String = Split(NombreSeccion, "$")(1)
             BuscarEnTabla(IdSeccion)
             MostrarSeccion()
         End If
@@ -738,8 +737,6 @@ Public Class frm_Principal
         For Each row As DataRow In dsObjetos.Tables("Secciones").Rows
             Dim seccion As New Seccion(row.Item(varInicio.Nombre_Campo_Config_codigoseccion).ToString, row.Item(varInicio.Nombre_Campo_Config_nombreSeccion).ToString, row.Item(varInicio.Campo_color).ToString, row.Item(varInicio.Nombre_Campo_Config_codigo_o_descripcion).ToString, row.Item(varInicio.Nombre_Campo_Config_colorfondo).ToString, CInt(IIf(IsDBNull(row.Item(varInicio.Nombre_Campo_Config_posicion)) = True, 0, row.Item(varInicio.Nombre_Campo_Config_posicion).ToString)))
 
-            objpanel_Seccion = New PanelTactil.ObjetoPanel()
-            ' The object created just above is replaced by the one CrearObjetoPanel builds.
             objpanel_Seccion = CrearObjetoPanel(seccion, i, 12)
             objpanel_Seccion.ColorMarcoBoton = colorcabeceraPanel
 
@@ -757,7 +754,7 @@ Public Class frm_Principal
         ' valor must be a Seccion and tamLetra is the Arial point size. The button takes the
         ' section's name as label text and the Seccion itself as Valor, which the click handler
         ' reads back.
-        Dim elSeccion As New PanelTactil.ObjetoPanel
+        Dim elSeccion As PanelTactil.ObjetoPanel
         Dim unaSeccion As Seccion = CType(valor, Seccion)
 
         'Construcción del ObjetoPanel
@@ -787,8 +784,7 @@ Public Class frm_Principal
 
     'Evento al pulsar sobre un boton seccion
     Private Sub ClickSeccionMostrarArticulos(ByVal sender As Object, ByVal o As Object)
-        Dim elObjetoPanel As New PanelTactil.ObjetoPanel
-        elObjetoPanel = CType(o, PanelTactil.ObjetoPanel)
+        Dim elObjetoPanel As PanelTactil.ObjetoPanel = CType(o, PanelTactil.ObjetoPanel)
 
         ' Empty cells of the touch panel carry no Seccion.
         If elObjetoPanel.Valor Is Nothing Then 'Clickar sobre  una seccion vacía
@@ -825,7 +821,6 @@ Public Class frm_Principal
             ' key is searched.
             CargarDatosAdaptador()
             Dim CodigoSeccion As String = Split(NombreSeccion, "$")(0)
-            Dim Nombre As String = Split(NombreSeccion, "$")(1)
 
             BuscarEnTabla(CodigoSeccion)
             MostrarSeccion()
