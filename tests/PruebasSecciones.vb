@@ -79,7 +79,7 @@ Public Class PruebasSecciones
         Return f.panelSecciones.interno.Controls.Cast(Of PanelTactil.ObjetoPanel).ToList()
     End Function
 
-    <Test> Public Sub J1_ArrancaYMuestraLaPrimeraSeccion()
+    <Test> Public Sub ArrancaYMuestraLaPrimeraSeccion()
         Abrir()
         Assert.That(f.Visible)
         Assert.That(f.txtnombre.Text, [Is].EqualTo("Bebidas"))
@@ -87,7 +87,7 @@ Public Class PruebasSecciones
         Assert.That(f.fm_boton.Visible, [Is].False)
     End Sub
 
-    <Test> Public Sub J2_InstanceAbreUnaSolaVentana()
+    <Test> Public Sub InstanceAbreUnaSolaVentana()
         Dim primera = frm_Principal.Instance(cn, "CENTRO", "CENTRO", New Utilidades.Redimensionar(cn, "CENTRO", "CENTRO"), "es-ES")
         f = primera
         primera.Show()
@@ -97,7 +97,7 @@ Public Class PruebasSecciones
         Assert.That(frm_Principal.Instance(cn, "CENTRO", "CENTRO", New Utilidades.Redimensionar(cn, "", ""), "es-ES"), [Is].Not.SameAs(primera))
     End Sub
 
-    <Test> Public Sub J3_PanelEnOrdenYNavegacionAcotada()
+    <Test> Public Sub PanelEnOrdenYNavegacionAcotada()
         Ejecutar("update SeccionesObjetos set posicion=0 where codigo=3")
         Abrir()
         Assert.That(Botones().Select(Function(b) b.TextoLabel), [Is].EqualTo({"Postres", "Bebidas", "Comidas"}))
@@ -116,7 +116,7 @@ Public Class PruebasSecciones
         Assert.That(f.txtnombre.Text, [Is].EqualTo("Bebidas"))
     End Sub
 
-    <Test> Public Sub J4_NuevaSeccionYLimite()
+    <Test> Public Sub NuevaSeccionYLimite()
         Abrir()
         f.cmdNuevo.PerformClick()
         Assert.That(f.txtcodigo.Text, [Is].EqualTo("4"))
@@ -143,7 +143,7 @@ Public Class PruebasSecciones
         Assert.That(f.txtcodigo.Text, [Is].EqualTo("5"))
     End Sub
 
-    <Test> Public Sub J5_ModificarCancelarYErrores()
+    <Test> Public Sub ModificarCancelarYErrores()
         Abrir()
         f.txtnombre.Text = "Refrescos"
         Assert.That(f.fm_boton.Visible)
@@ -173,7 +173,7 @@ Public Class PruebasSecciones
         Assert.That(Botones()(0).ColorBoton.ToArgb, [Is].EqualTo(Color.Red.ToArgb))
     End Sub
 
-    <Test> Public Sub J6_J7_SinLicenciaNoSeEliminaNiRecupera()
+    <Test> Public Sub SinLicenciaNoSeEliminaNiRecupera()
         Abrir()
         Responder()
         f.cmdEliminar.PerformClick()
@@ -185,7 +185,7 @@ Public Class PruebasSecciones
         Assert.That(Leer("select count(*) from Secciones"), [Is].EqualTo(3))
     End Sub
 
-    <Test> Public Sub J7_RecuperarDevuelveLaEliminada()
+    <Test> Public Sub RecuperarDevuelveLaEliminada()
         Ejecutar("update SeccionesObjetos set SIGUE=0 where codigo=3")
         Elegir("")
         Assert.That(New Recuperar.Secciones().Recuperar(cn), [Is].EqualTo(FormIni.Salir))
@@ -195,7 +195,7 @@ Public Class PruebasSecciones
         Assert.That(Leer("select SIGUE from SeccionesObjetos where codigo=3"), [Is].EqualTo(1))
     End Sub
 
-    <Test> Public Sub J8_BuscarMuestraLaElegida()
+    <Test> Public Sub BuscarMuestraLaElegida()
         Abrir()
         Elegir("")
         f.cmdBuscar.PerformClick()
@@ -205,7 +205,7 @@ Public Class PruebasSecciones
         Assert.That(f.txtnombre.Text, [Is].EqualTo("Postres"))
     End Sub
 
-    <Test> Public Sub J9_AyudaAbreLaPagina()
+    <Test> Public Sub AyudaAbreLaPagina()
         Dim carpeta As String = Path.Combine(Path.GetTempPath(), "abridor")
         Directory.CreateDirectory(carpeta)
         File.WriteAllText(carpeta & "/xdg-open", "#!/bin/sh" & vbLf & "echo ""$@"" > " & carpeta & "/abierto" & vbLf)
@@ -222,7 +222,7 @@ Public Class PruebasSecciones
         Assert.That(pagina, [Is].EqualTo(Path.Combine(Application.StartupPath, "secciones.asp")))
     End Sub
 
-    <Test> Public Sub J10_BanderaAbreConfiguracionRegional()
+    <Test> Public Sub BanderaAbreConfiguracionRegional()
         Abrir()
         Lanzar(f.Bandera, "OnClick", EventArgs.Empty)
         Dim regional As ConfRegional.frm_Principal = Application.OpenForms.OfType(Of ConfRegional.frm_Principal).Single()
@@ -232,7 +232,7 @@ Public Class PruebasSecciones
         Assert.That(Leer("select Decimales from Monetario where Arbol='CENTROCENTRO'"), [Is].EqualTo(3))
     End Sub
 
-    <Test> Public Sub J11_ReducirYCambiarColores()
+    <Test> Public Sub ReducirYCambiarColores()
         Abrir()
         Dim ancho As Integer = f.Width
         f.fr_Zoom1.PerformClick()
@@ -246,7 +246,7 @@ Public Class PruebasSecciones
         Assert.That(f.fr_cabecera.BackColor.ToArgb, [Is].EqualTo(-13619152))
     End Sub
 
-    <Test> Public Sub J12_RedimensionarEscalaCadaControl()
+    <Test> Public Sub RedimensionarEscalaCadaControl()
         Abrir()
         Dim ancho As Integer = f.Width
         Dim alto As Integer = f.Height
@@ -261,7 +261,7 @@ Public Class PruebasSecciones
         Assert.That(f.txtnombre.Font.Size, [Is].EqualTo(letra / 2).Within(0.5))
     End Sub
 
-    <Test> Public Sub J13_LeyendasYNombreDelEnsamblado()
+    <Test> Public Sub LeyendasYNombreDelEnsamblado()
         Abrir()
         Lanzar(f.fr_Zoom1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 1, 1, 0))
         Assert.That(f.LblInfo_Zoom1.Visible)
@@ -273,7 +273,7 @@ Public Class PruebasSecciones
         Assert.That(f.lblDll.Text, [Is].EqualTo(GetType(frm_Principal).Assembly.GetName().Name))
     End Sub
 
-    <Test> Public Sub J14_TraduceLosTextosConFila()
+    <Test> Public Sub TraduceLosTextosConFila()
         Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("en-GB")
         f = New frm_Principal(cn, "CENTRO", "CENTRO", New Utilidades.Redimensionar(cn, "", ""), "en-GB")
         Assert.That(f.lblTitulo.Text, [Is].EqualTo("Sections"))
@@ -284,7 +284,7 @@ Public Class PruebasSecciones
         Assert.That(f.lblTitulo.Text, [Is].EqualTo("Secciones"))
     End Sub
 
-    <Test> Public Sub J15_LicenciaCaducadaCierraLaPantalla()
+    <Test> Public Sub LicenciaCaducadaCierraLaPantalla()
         Ejecutar("insert into Licencias values ('CENTROCENTRO', '3', '2020-01-01', '2020-12-31')")
         Responder()
         Abrir()
@@ -293,7 +293,7 @@ Public Class PruebasSecciones
         Assert.That(f.IsDisposed OrElse Not f.Visible)
     End Sub
 
-    <Test> Public Sub J16_MigracionCopiaAltasYCambios()
+    <Test> Public Sub MigracionCopiaAltasYCambios()
         Ejecutar("update Migracion set TipoMigracion='SQL'")
         Abrir()
         f.cmdNuevo.PerformClick()
